@@ -318,9 +318,7 @@ Public Class UserControl1
                 If Not IsConected = 2 Then
                     Form1.Alert.ShowBalloonTip(4000)
                     totaldisconnect += 1
-                    ' This path shows the bare count, while the other router path shows
-                    ' "Connection lost : N times".
-                    disconectslbl.Content = totaldisconnect
+                    disconectslbl.Content = "Connection lost : " + totaldisconnect.ToString + " times"
                     Form1.DataGridView1.Rows.Add({My.Computer.Clock.LocalTime.Day.ToString + "/" + My.Computer.Clock.LocalTime.Month.ToString + "/" + My.Computer.Clock.LocalTime.Year.ToString, My.Computer.Clock.LocalTime.TimeOfDay.Hours.ToString + ":" + My.Computer.Clock.LocalTime.TimeOfDay.Minutes.ToString, "-", "-", "Connection Down"})
                     IsConected = 2
                     ' Lets the grid and the balloon tip process pending messages before the
@@ -472,7 +470,7 @@ Public Class UserControl1
                 StatusLbl.Content = "Disconnected"
                 If Not IsConected = 2 Then
                     totaldisconnect += 1
-                    disconectslbl.Content = "Connection lost : " + totaldisconnect.ToString + "times"
+                    disconectslbl.Content = "Connection lost : " + totaldisconnect.ToString + " times"
                     Form1.DataGridView1.Rows.Add({My.Computer.Clock.LocalTime.Day.ToString + "/" + My.Computer.Clock.LocalTime.Month.ToString + "/" + My.Computer.Clock.LocalTime.Year.ToString, My.Computer.Clock.LocalTime.TimeOfDay.Hours.ToString + ":" + My.Computer.Clock.LocalTime.TimeOfDay.Minutes.ToString, RouterInfo.SnrDown(0), RouterInfo.SnrUp(0), "Connection Down"})
                     Imagenotconnected.Visibility = Windows.Visibility.Visible
                     ImageConnected.Visibility = Windows.Visibility.Hidden
@@ -500,7 +498,7 @@ Public Class UserControl1
                 RouteripLbl.Content = "192.168.1.1"
                 ' arp output is written to a file and read back by line. The MAC is taken from the
                 ' third line, starting at a fixed column and ending at the first space.
-                Shell("cmd.exe /C arp -a>c:\macinfo.txt", AppWinStyle.MinimizedNoFocus, False)
+                Shell("cmd.exe /C arp -a>c:\macinfo.txt", AppWinStyle.MinimizedNoFocus, True)
                 texttemp = ReadLineFormFile("c:\macinfo.txt", 3)
                 Tempstring = texttemp.Substring(24)
                 RouterInfo.MacAdress = Tempstring.Split(" ")
@@ -813,7 +811,7 @@ Public Class UserControl1
 
         While PrintIsOnProgress
             My.Application.DoEvents()
-            File.Delete(DirectorySave + "/temp.txt ")
+            File.Delete(DirectorySave + "/templog.txt ")
         End While
 
     End Sub
