@@ -96,7 +96,7 @@ Public Class Files
         Encrypt = 1
     End Enum
     Public Shared Function SecureFile(ByVal File As String, ByVal Password As String, Optional ByVal Method As CryptAction = CryptAction.Encrypt) As Boolean
-        Dim FFile As New FileStream(File & ".X", FileMode.OpenOrCreate, FileAccess.Write)
+        Dim FFile As New FileStream(File & ".X", FileMode.Create, FileAccess.Write)
         Dim SFile As New FileStream(File, FileMode.Open, FileAccess.Read)
         Dim FLength As Long = SFile.Length
         Dim Buffer(4096) As Byte
@@ -122,6 +122,7 @@ Public Class Files
         FFile.Close()
         My.Computer.FileSystem.DeleteFile(File)
         My.Computer.FileSystem.RenameFile(File & ".X", My.Computer.FileSystem.GetName(File))
+        Return True
     End Function
 #End Region
 
@@ -197,6 +198,7 @@ Public Class Files
                     printfontsize = fontsize
                     printfontfamily = fontfamily
                     printDocument1.Print()
+                    Return True
                 End Using
             End Using
         Catch e As Exception
@@ -215,6 +217,7 @@ Public Class Files
         Dim printFont As New Font(printfontfamily, printfontsize)
         e.Graphics.MeasureString(stringToPrint, printFont, e.MarginBounds.Size, StringFormat.GenericTypographic, charFitted, linesFilled)
         e.Graphics.DrawString(stringToPrint, printFont, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+        printFont.Dispose()
         stringToPrint = stringToPrint.Substring(charFitted)
         e.HasMorePages = (stringToPrint.Length > 0)
 

@@ -59,9 +59,11 @@ Public Class FilesTests
         Dim Original As Byte() = Encoding.ASCII.GetBytes(New String("x"c, 5000) & "end of log")
         Dim FilePath As String = Path.Combine(Folder, "log.txt")
         File.WriteAllBytes(FilePath, Original)
-        Files.SecureFile(FilePath, "secret")
+        ' A longer temp file left by an earlier run must not leave its tail in the result.
+        File.WriteAllBytes(FilePath & ".X", New Byte(9999) {})
+        Assert.True(Files.SecureFile(FilePath, "secret"))
         Assert.NotEqual(Original, File.ReadAllBytes(FilePath))
-        Files.SecureFile(FilePath, "secret", Files.CryptAction.Decrypt)
+        Assert.True(Files.SecureFile(FilePath, "secret", Files.CryptAction.Decrypt))
         Assert.Equal(Original, File.ReadAllBytes(FilePath))
     End Sub
 
@@ -80,7 +82,7 @@ Public Class FilesTests
         Dim PdfFolder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Directory.CreateDirectory(PdfFolder)
         Dim Before As New List(Of String)(Directory.GetFiles(PdfFolder, "*.pdf"))
-        Files.PrintTextFile(WriteFile("print.txt", "NetCheck Log File" & vbCrLf & "Connection active"), 7, "Segoe UI")
+        Assert.True(Files.PrintTextFile(WriteFile("print.txt", "NetCheck Log File" & vbCrLf & "Connection active" & vbCrLf), 7, "Segoe UI"))
         Assert.False(Files.PrintIsOnProgress)
 
         Dim Printed As String = Nothing
