@@ -36,7 +36,11 @@ Public Class PrintLogfrm
     End Sub
 
     Private Sub FindLogs_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles FindLogs.RunWorkerCompleted
-        PrintForm1.MessageLabel.Content = "Found :" & LogFileGrid.Rows.Count.ToString & " " & "Log Files to print."
+        If e.Error IsNot Nothing Then
+            PrintForm1.MessageLabel.Content = e.Error.Message
+        Else
+            PrintForm1.MessageLabel.Content = "Found :" & LogFileGrid.Rows.Count.ToString & " " & "Log Files to print."
+        End If
         PrintForm1.Label2.Content = "Pending..."
         ' Reset so that a later run starts indexing from zero.
         CurrentFile.Clear()

@@ -83,6 +83,11 @@ Public Class UserControl1
     Dim commandpind As Integer
     Dim commandcmd As Integer
     Dim asasasaas As Boolean
+    ''' <summary>
+    ''' The router pages and the arp output are saved here, in the user's temp folder, which an
+    ''' ordinary user may write.
+    ''' </summary>
+    Dim InfoFolder As String = Path.GetTempPath()
 
     ''' <summary>
     ''' Copies each direct subfolder of the chosen folder into the application folder, overwriting
@@ -195,13 +200,14 @@ Public Class UserControl1
             sw.Flush()
             sw.Close()
         Catch ex As Exception
+            MsgBox("The log could not be saved." + vbCrLf + ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
 
     ''' <summary>
     ''' Reads one status page with WebClient and parses the saved copy by fixed line numbers. The
-    ''' download blocks the UI thread. On a WebException the timer stops and no log row is written
+    ''' download blocks the UI thread. On an error the timer stops and no log row is written
     ''' for this tick, so the user must start the monitor again.
     ''' </summary>
     Private Sub CheckBaudtek()
@@ -215,25 +221,25 @@ Public Class UserControl1
             weburi = New Uri("http://192.168.1.1/status/status_deviceinfo.htm")
             asasasa = RouterPage.DownloadString(weburi)
             webdocu2.LoadHtml(asasasa)
-            webdocu2.Save("c:/RouterInfo.htm")
+            webdocu2.Save(InfoFolder + "RouterInfo.htm")
 
 
             ' Each value is the text before the first "<" on a fixed line of the saved page. The
             ' line numbers belong to this router's page layout and are not read in top-to-bottom
             ' order.
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 28)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 28)
             RouterInfo.RouterFirmware = texttemp.Split("<")
             FirmwareLbl.Content = RouterInfo.RouterFirmware(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 31)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 31)
             RouterInfo.MacAdress = texttemp.Split("<")
             MacLbl.Content = RouterInfo.MacAdress(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 36)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 36)
             RouterInfo.RouterIP = texttemp.Split("<")
             RouteripLbl.Content = RouterInfo.RouterIP(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 60)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 60)
             RouterInfo.RouterConnected = texttemp.Split("<")
             ' Only the exact text "Connected" counts as up. Any other text, including an empty
             ' line, shows Disconnected.
@@ -247,66 +253,66 @@ Public Class UserControl1
                 ImageConnected.Visibility = Windows.Visibility.Visible
             End If
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 96)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 96)
             RouterInfo.adsltype = texttemp.Split("<")
             adslkindlbl.Content = RouterInfo.adsltype(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 99)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 99)
             RouterInfo.annextype = texttemp.Split("<")
             AnnexLbl.Content = RouterInfo.annextype(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 63)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 63)
             RouterInfo.connectiontype = texttemp.Split("<")
             ConnectiontypeLbl.Content = RouterInfo.connectiontype(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 83)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 83)
             RouterInfo.ConnectionTime = texttemp.Split("<")
             UptimeLbl.Content = RouterInfo.ConnectionTime(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 106)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 106)
             RouterInfo.SnrDown = texttemp.Split("<")
             DSNR.Value = RouterInfo.SnrDown(0)
             Dsnrlbl.Content = "SNR :" + RouterInfo.SnrDown(0).ToString
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 107)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 107)
             RouterInfo.SnrUp = texttemp.Split("<")
             USNRgraph.Value = RouterInfo.SnrUp(0)
             usnrlbl.Content = "SNR :" + RouterInfo.SnrUp(0).ToString
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 110)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 110)
             RouterInfo.AtDown = texttemp.Split("<")
             DAttenuation.Content = "Attenuation :" + RouterInfo.AtDown(0).ToString
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 111)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 111)
             RouterInfo.AtUp = texttemp.Split("<")
             UAttenuation.Content = "Attenuation :" + RouterInfo.AtUp(0).ToString
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 114)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 114)
             RouterInfo.SpeedD = texttemp.Split("<")
             DSpeed.Value = RouterInfo.SpeedD(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 115)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 115)
             RouterInfo.SpeedU = texttemp.Split("<")
             USpeed.Value = RouterInfo.SpeedU(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 67)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 67)
             RouterInfo.RealIP = texttemp.Split("<")
             ExternalipLbl.Content = RouterInfo.RealIP(0)
 
-            texttemp = ReadLineFormFile("c:/RouterInfo.htm", 42)
+            texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 42)
             RouterInfo.NATStatus = texttemp.Split("<")
             NatLbl.Content = RouterInfo.NATStatus(0)
 
 
-        Catch ex As WebException
+        Catch ex As Exception
             checkinterval.Stop()
             Exit Sub
         End Try
 
         Try
 
-            ' Logging runs in its own Try, so a failure here does not stop the timer the way a
-            ' WebException above does.
+            ' Logging runs in its own Try, so a failure here does not stop the timer the way an
+            ' error above does.
             If RouterInfo.RouterConnected(0) = "Connected" Then
                 Form1.DataGridView1.Rows.Add({My.Computer.Clock.LocalTime.Day.ToString + "/" + My.Computer.Clock.LocalTime.Month.ToString + "/" + My.Computer.Clock.LocalTime.Year.ToString, My.Computer.Clock.LocalTime.TimeOfDay.Hours.ToString + ":" + My.Computer.Clock.LocalTime.TimeOfDay.Minutes.ToString, RouterInfo.SnrDown(0), RouterInfo.SnrUp(0), "Connection active"})
                 IsConected = 1
@@ -336,7 +342,7 @@ Public Class UserControl1
         flexposition += 1
         ' The user name and password go in the URI's user-info part. The page loads in a hidden
         ' WebBrowser and is parsed when DocumentCompleted fires, not here.
-        weburi = New Uri("http://" + Userbox.Text + ":" + Codebox.Password + "@192.168.1.1/cgi/b/dsl/dt/?be=0&l0=1&l1=0")
+        weburi = New Uri("http://" + Uri.EscapeDataString(Userbox.Text) + ":" + Uri.EscapeDataString(Codebox.Password) + "@192.168.1.1/cgi/b/dsl/dt/?be=0&l0=1&l1=0")
         webbrowser1.Navigate(weburi)
     End Sub
 
@@ -366,7 +372,7 @@ Public Class UserControl1
     ''' <summary>
     ''' Step one of a three-page chain for this router model. Each page's DocumentCompleted parses
     ''' that page and navigates the next browser, so webbrowser2 and webbrowser3 load only after
-    ''' this page has parsed without a WebException. Every handler checks checkinterval.Enabled, so
+    ''' this page has parsed without an error. Every handler checks checkinterval.Enabled, so
     ''' pausing the monitor ends the chain at the next page.
     ''' </summary>
     Private Sub webbrowser1_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles webbrowser1.DocumentCompleted
@@ -383,25 +389,25 @@ Public Class UserControl1
                 Try
 
                     webdocu2.LoadHtml(webbrowser1.DocumentText)
-                    webdocu2.Save("c:/RouterInfo.htm")
+                    webdocu2.Save(InfoFolder + "RouterInfo.htm")
 
 
                     ' Values are cut from fixed line numbers and column offsets of the saved page,
                     ' so any change in the router's page layout shifts every field. Each value
                     ' runs from its offset to the next "<".
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 67)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 67)
                     Tempstring = texttemp.Substring(50)
                     RouterInfo.adsltype = Tempstring.Split("<")
                     ' Only the first space-separated word of the ADSL type is shown.
                     DSLTYPE = RouterInfo.adsltype(0).Split(" ")
                     adslkindlbl.Content = DSLTYPE(0)
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 65)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 65)
                     Tempstring = texttemp.Substring(48)
                     RouterInfo.ConnectionTime = Tempstring.Split("<")
                     UptimeLbl.Content = RouterInfo.ConnectionTime(0)
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 79)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 79)
                     Tempstring = texttemp.Substring(73)
                     RouterInfo.SnrDown = Tempstring.Split("<")
 
@@ -417,7 +423,7 @@ Public Class UserControl1
                     USNRgraph.Value = RouterInfo.SnrUp(0)
                     usnrlbl.Content = "SNR :" + RouterInfo.SnrUp(0)
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 77)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 77)
                     Tempstring = texttemp.Substring(80)
                     RouterInfo.AtDown = Tempstring.Split("<")
                     DAttenuation.Content = "Attenuation :" + RouterInfo.AtDown(0)
@@ -427,7 +433,7 @@ Public Class UserControl1
 
                     UAttenuation.Content = "Attenuation :" + RouterInfo.AtUp(0)
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 71)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 71)
                     Tempstring = texttemp.Substring(79)
                     RouterInfo.SpeedD = Tempstring.Split("<")
                     DSpeed.Value = RouterInfo.SpeedD(0)
@@ -436,20 +442,20 @@ Public Class UserControl1
                     RouterInfo.SpeedU = Tempstring.Split("/")
                     USpeed.Value = RouterInfo.SpeedU(0)
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 75)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 75)
                     Tempstring = texttemp.Substring(77)
                     RouterInfo.PowerDown = Tempstring.Split("<")
                     Label10.Content = "Output Power(dB) :" + RouterInfo.PowerDown(0).ToString
 
-                    texttemp = ReadLineFormFile("c:/RouterInfo.htm", 75)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 75)
                     Tempstring = texttemp.Substring(70)
                     RouterInfo.PowerUp = Tempstring.Split("/")
                     Label11.Content = "Output Power(dB) :" + RouterInfo.PowerUp(0).ToString
 
-                    weburi = New Uri("http://" + Userbox.Text + ":" + Codebox.Password + "@192.168.1.1/cgi/b/is/_pppoe_/dt/?be=0&l0=1&l1=2&name=Internet")
+                    weburi = New Uri("http://" + Uri.EscapeDataString(Userbox.Text) + ":" + Uri.EscapeDataString(Codebox.Password) + "@192.168.1.1/cgi/b/is/_pppoe_/dt/?be=0&l0=1&l1=2&name=Internet")
                     webbrowser2.Navigate(weburi)
 
-                Catch ex As WebException
+                Catch ex As Exception
                     checkinterval.Stop()
                     Exit Sub
                 End Try
@@ -471,7 +477,7 @@ Public Class UserControl1
                 If Not IsConected = 2 Then
                     totaldisconnect += 1
                     disconectslbl.Content = "Connection lost : " + totaldisconnect.ToString + " times"
-                    Form1.DataGridView1.Rows.Add({My.Computer.Clock.LocalTime.Day.ToString + "/" + My.Computer.Clock.LocalTime.Month.ToString + "/" + My.Computer.Clock.LocalTime.Year.ToString, My.Computer.Clock.LocalTime.TimeOfDay.Hours.ToString + ":" + My.Computer.Clock.LocalTime.TimeOfDay.Minutes.ToString, RouterInfo.SnrDown(0), RouterInfo.SnrUp(0), "Connection Down"})
+                    Form1.DataGridView1.Rows.Add({My.Computer.Clock.LocalTime.Day.ToString + "/" + My.Computer.Clock.LocalTime.Month.ToString + "/" + My.Computer.Clock.LocalTime.Year.ToString, My.Computer.Clock.LocalTime.TimeOfDay.Hours.ToString + ":" + My.Computer.Clock.LocalTime.TimeOfDay.Minutes.ToString, If(RouterInfo.SnrDown Is Nothing, "-", RouterInfo.SnrDown(0)), If(RouterInfo.SnrUp Is Nothing, "-", RouterInfo.SnrUp(0)), "Connection Down"})
                     Imagenotconnected.Visibility = Windows.Visibility.Visible
                     ImageConnected.Visibility = Windows.Visibility.Hidden
                     Form1.Alert.ShowBalloonTip(4000)
@@ -488,34 +494,37 @@ Public Class UserControl1
 
         If internetstatus Then
             If checkinterval.Enabled Then
+                Try
+                    webdocu2.LoadHtml(webbrowser2.DocumentText)
+                    webdocu2.Save(InfoFolder + "RouterInfo2.htm")
+                    ' On this path, NAT status and router IP are fixed values, not read from the
+                    ' router.
+                    NATStatus = "Not available"
+                    NatLbl.Content = NATStatus
+                    RouteripLbl.Content = "192.168.1.1"
+                    ' arp output is written to a file and read back by line. The MAC is taken from the
+                    ' third line, starting at a fixed column and ending at the first space.
+                    Shell("cmd.exe /C arp -a>""" + InfoFolder + "macinfo.txt""", AppWinStyle.MinimizedNoFocus, True)
+                    texttemp = ReadLineFormFile(InfoFolder + "macinfo.txt", 3)
+                    Tempstring = texttemp.Substring(24)
+                    RouterInfo.MacAdress = Tempstring.Split(" ")
+                    MacLbl.Content = RouterInfo.MacAdress(0)
 
-                webdocu2.LoadHtml(webbrowser2.DocumentText)
-                webdocu2.Save("c:/RouterInfo2.htm")
-                ' On this path, NAT status and router IP are fixed values, not read from the
-                ' router.
-                NATStatus = "Not available"
-                NatLbl.Content = NATStatus
-                RouteripLbl.Content = "192.168.1.1"
-                ' arp output is written to a file and read back by line. The MAC is taken from the
-                ' third line, starting at a fixed column and ending at the first space.
-                Shell("cmd.exe /C arp -a>c:\macinfo.txt", AppWinStyle.MinimizedNoFocus, True)
-                texttemp = ReadLineFormFile("c:\macinfo.txt", 3)
-                Tempstring = texttemp.Substring(24)
-                RouterInfo.MacAdress = Tempstring.Split(" ")
-                MacLbl.Content = RouterInfo.MacAdress(0)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo2.htm", 83)
+                    Tempstring = texttemp.Substring(46)
+                    RouterInfo.connectiontype = Tempstring.Split("<")
+                    ConnectiontypeLbl.Content = RouterInfo.connectiontype(0)
 
-                texttemp = ReadLineFormFile("c:/RouterInfo2.htm", 83)
-                Tempstring = texttemp.Substring(46)
-                RouterInfo.connectiontype = Tempstring.Split("<")
-                ConnectiontypeLbl.Content = RouterInfo.connectiontype(0)
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo2.htm", 107)
+                    Tempstring = texttemp.Substring(52)
+                    RouterInfo.RealIP = Tempstring.Split("<")
+                    ExternalipLbl.Content = RouterInfo.RealIP(0)
 
-                texttemp = ReadLineFormFile("c:/RouterInfo2.htm", 107)
-                Tempstring = texttemp.Substring(52)
-                RouterInfo.RealIP = Tempstring.Split("<")
-                ExternalipLbl.Content = RouterInfo.RealIP(0)
-
-                weburi = New Uri("http://" + Userbox.Text + ":" + Codebox.Password + "@192.168.1.1/cgi/b/ST/?be=0&l0=0&l1=-1")
-                webbrowser3.Navigate(weburi)
+                    weburi = New Uri("http://" + Uri.EscapeDataString(Userbox.Text) + ":" + Uri.EscapeDataString(Codebox.Password) + "@192.168.1.1/cgi/b/ST/?be=0&l0=0&l1=-1")
+                    webbrowser3.Navigate(weburi)
+                Catch ex As Exception
+                    checkinterval.Stop()
+                End Try
             End If
         End If
     End Sub
@@ -528,20 +537,22 @@ Public Class UserControl1
 
         If internetstatus Then
             If checkinterval.Enabled Then
+                Try
+                    webdocu2.LoadHtml(webbrowser3.DocumentText)
+                    webdocu2.Save(InfoFolder + "RouterInfo3.htm")
 
-                webdocu2.LoadHtml(webbrowser3.DocumentText)
-                webdocu2.Save("c:/RouterInfo3.htm")
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo3.htm", 69)
+                    Tempstring = texttemp.Substring(58)
+                    RouterInfo.RouterFirmware = Tempstring.Split("<")
+                    FirmwareLbl.Content = RouterInfo.RouterFirmware(0)
 
-                texttemp = ReadLineFormFile("c:/RouterInfo3.htm", 69)
-                Tempstring = texttemp.Substring(58)
-                RouterInfo.RouterFirmware = Tempstring.Split("<")
-                FirmwareLbl.Content = RouterInfo.RouterFirmware(0)
-
-                texttemp = ReadLineFormFile("c:/RouterInfo3.htm", 67)
-                Tempstring = texttemp.Substring(55)
-                RouterInfo.SerialNumber = Tempstring.Split("<")
-                Label7.Content = RouterInfo.SerialNumber(0)
-
+                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo3.htm", 67)
+                    Tempstring = texttemp.Substring(55)
+                    RouterInfo.SerialNumber = Tempstring.Split("<")
+                    Label7.Content = RouterInfo.SerialNumber(0)
+                Catch ex As Exception
+                    checkinterval.Stop()
+                End Try
             End If
         End If
     End Sub
@@ -596,6 +607,10 @@ Public Class UserControl1
     End Sub
 
     Private Sub Button10_Click(ByVal sender As Object, ByVal e As ActiproSoftware.Windows.Controls.Ribbon.Controls.ExecuteRoutedEventArgs) Handles Button10.Click
+        If Not IsNumeric(textbox1.Text) OrElse CInt(textbox1.Text) < 1 Then
+            MsgBox("Please enter the check interval in seconds.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         My.Settings.RouterModel = RouterCombo.Text
         My.Settings.Password = Codebox.Password
         My.Settings.Username = Userbox.Text
@@ -811,8 +826,8 @@ Public Class UserControl1
 
         While PrintIsOnProgress
             My.Application.DoEvents()
-            File.Delete(DirectorySave + "/templog.txt ")
         End While
+        File.Delete(DirectorySave + "/templog.txt ")
 
     End Sub
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As ActiproSoftware.Windows.Controls.Ribbon.Controls.ExecuteRoutedEventArgs) Handles Button13.Click
@@ -910,10 +925,10 @@ Public Class UserControl1
 
         currentip = TextBox2.Text
         Pingresult.Content = ("Pinging the selected server.....")
-        If RadioButton1.IsChecked = True Then
+        If RadioButton1.IsChecked = True AndAlso ValidateIP.IsBusy = False Then
             ValidateIP.RunWorkerAsync()
         End If
-        If RadioButton2.IsChecked = True Then
+        If RadioButton2.IsChecked = True AndAlso Resolvedns.IsBusy = False Then
             Resolvedns.RunWorkerAsync()
         End If
 
@@ -930,7 +945,9 @@ Public Class UserControl1
     Private Sub ValidateIP_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ValidateIP.RunWorkerCompleted
 
         If isvalidated Then
-            getpings.RunWorkerAsync()
+            If getpings.IsBusy = False Then
+                getpings.RunWorkerAsync()
+            End If
         ElseIf Not isvalidated Then
             Pingresult.Content = ("The IP address was invalid or could not reach server.")
         End If
