@@ -44,12 +44,12 @@ Public Class Files
     ''' </summary>
     ''' <param name="file">File name (full path)</param>
     ''' <param name="lineNum">Line to read</param>
-    Public Shared Function ReadLineFormFile(ByVal [file] As String, ByVal lineNum As Integer) As String
+    Public Shared Function ReadLineFormFile(ByVal file As String, ByVal lineNum As Integer) As String
         Dim linedText As String = String.Empty
         Try
-            Using fileReader As New StreamReader([file])
+            Using fileReader As New StreamReader(file)
                 linedText = fileReader.ReadToEnd().Replace(vbCrLf, vbLf).Replace(vbLf & vbCr, vbLf)
-                Dim orig As String() = linedText.Split(New [Char]() {ControlChars.Lf})
+                Dim orig As String() = linedText.Split(New Char() {ControlChars.Lf})
                 If orig.Length > 1 Then
                     If lineNum < orig.Length AndAlso lineNum >= 0 Then
                         Return orig(lineNum)
@@ -171,7 +171,7 @@ Public Class Files
     ''' <summary>
     ''' Status of printing
     ''' </summary>
-    Public Shared Property [PrintIsOnProgress]() As Boolean
+    Public Shared Property PrintIsOnProgress() As Boolean
         Get
             Return _PrintIsOnProgress
         End Get
@@ -202,7 +202,7 @@ Public Class Files
                 End Using
             End Using
         Catch e As Exception
-            Return Nothing
+            Return False
         End Try
     End Function
     Private Shared Sub printDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles printDocument1.EndPrint
