@@ -65,7 +65,7 @@ Public Class UserControl1
         Dim SerialNumber() As String
     End Structure
     Dim weburi As Uri
-    Dim asasasa As String
+    Dim PageHtml As String
     Dim webdocu2 As New HtmlAgilityPack.HtmlDocument
     Dim texttemp As String
     WithEvents webbrowser1 As New System.Windows.Forms.WebBrowser
@@ -82,7 +82,6 @@ Public Class UserControl1
     Dim currentip As String
     Dim commandpind As Integer
     Dim commandcmd As Integer
-    Dim asasasaas As Boolean
     ''' <summary>
     ''' The router pages and the arp output are saved here, in the user's temp folder, which an
     ''' ordinary user may write.
@@ -219,8 +218,8 @@ Public Class UserControl1
         RouterPage.Credentials = Cred
         Try
             weburi = New Uri("http://192.168.1.1/status/status_deviceinfo.htm")
-            asasasa = RouterPage.DownloadString(weburi)
-            webdocu2.LoadHtml(asasasa)
+            PageHtml = RouterPage.DownloadString(weburi)
+            webdocu2.LoadHtml(PageHtml)
             webdocu2.Save(InfoFolder + "RouterInfo.htm")
 
 
