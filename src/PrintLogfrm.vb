@@ -16,7 +16,7 @@ Public Class PrintLogfrm
     End Sub
 
     Private Sub FindLogs_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles FindLogs.DoWork
-        Dim LogDir As New DirectoryInfo(My.Application.Info.DirectoryPath.ToString)
+        Dim LogDir As New DirectoryInfo(My.Application.Info.DirectoryPath)
         folderlist = LogDir.GetDirectories
         ' Only direct subfolders of the application folder are searched; text files beside the
         ' executable or nested deeper are not listed.
@@ -39,7 +39,7 @@ Public Class PrintLogfrm
         If e.Error IsNot Nothing Then
             PrintForm1.MessageLabel.Content = e.Error.Message
         Else
-            PrintForm1.MessageLabel.Content = "Found :" & LogFileGrid.Rows.Count.ToString & " " & "Log Files to print."
+            PrintForm1.MessageLabel.Content = "Found :" & LogFileGrid.Rows.Count.ToString & " Log Files to print."
         End If
         PrintForm1.Label2.Content = "Pending..."
         ' Reset so that a later run starts indexing from zero.

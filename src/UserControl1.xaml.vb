@@ -100,19 +100,18 @@ Public Class UserControl1
 
                 Optionsprogressbar.Visibility = Windows.Visibility.Visible
                 Optionsprogressbar.Value = 0
-                targetfolder = New DirectoryInfo(My.Application.Info.DirectoryPath.ToString)
-                Dim initialfolder As New DirectoryInfo(BackUpFolder.SelectedPath.ToString)
+                targetfolder = New DirectoryInfo(My.Application.Info.DirectoryPath)
+                Dim initialfolder As New DirectoryInfo(BackUpFolder.SelectedPath)
                 folderlist = initialfolder.GetDirectories
                 Optionsprogressbar.Maximum = folderlist.Length
 
                 For Each fold As DirectoryInfo In folderlist
-                    targetfolder.CreateSubdirectory(fold.Name.ToString)
+                    targetfolder.CreateSubdirectory(fold.Name)
                     Optionsprogressbar.Value = Optionsprogressbar.Value + 1
                     ' The count is shown before that folder's files are copied.
                     Statuslabel.Text = Optionsprogressbar.Value.ToString + " directories restored !"
                     For Each targetfile As FileInfo In fold.GetFiles
-                        Dim targetfile2 As FileInfo = targetfile
-                        targetfile2.CopyTo(targetfolder.FullName.ToString + "\" + fold.Name.ToString + "\" + targetfile.Name, True)
+                        targetfile.CopyTo(targetfolder.FullName + "\" + fold.Name + "\" + targetfile.Name, True)
                     Next
                 Next
             End If
@@ -130,18 +129,17 @@ Public Class UserControl1
             If Not BackUpFolder.SelectedPath = "" Then
                 Optionsprogressbar.Visibility = Windows.Visibility.Visible
                 Optionsprogressbar.Value = 0
-                targetfolder = New DirectoryInfo(BackUpFolder.SelectedPath.ToString)
-                Dim initialfolder As New DirectoryInfo(My.Application.Info.DirectoryPath.ToString)
+                targetfolder = New DirectoryInfo(BackUpFolder.SelectedPath)
+                Dim initialfolder As New DirectoryInfo(My.Application.Info.DirectoryPath)
                 folderlist = initialfolder.GetDirectories
                 Optionsprogressbar.Maximum = folderlist.Length
 
                 For Each fold As DirectoryInfo In folderlist
-                    targetfolder.CreateSubdirectory(fold.Name.ToString)
+                    targetfolder.CreateSubdirectory(fold.Name)
                     Optionsprogressbar.Value = Optionsprogressbar.Value + 1
                     Statuslabel.Text = Optionsprogressbar.Value.ToString + " directories backed up!"
                     For Each targetfile As FileInfo In fold.GetFiles
-                        Dim targetfile2 As FileInfo = targetfile
-                        targetfile2.CopyTo(targetfolder.FullName.ToString + "\" + fold.Name.ToString + "\" + targetfile.Name, True)
+                        targetfile.CopyTo(targetfolder.FullName + "\" + fold.Name + "\" + targetfile.Name, True)
                     Next
                 Next
             End If
@@ -179,13 +177,13 @@ Public Class UserControl1
             ' These fields are Nothing until a reading succeeds, and their header lines are
             ' skipped until then.
             If RouterInfo.adsltype IsNot Nothing Then
-                sw.WriteLine("ADSL Type" + RouterInfo.adsltype(0).ToString)
+                sw.WriteLine("ADSL Type" + RouterInfo.adsltype(0))
             End If
             If RouterInfo.SpeedD IsNot Nothing Then
-                sw.WriteLine("Download Speed" + RouterInfo.SpeedD(0).ToString)
+                sw.WriteLine("Download Speed" + RouterInfo.SpeedD(0))
             End If
             If RouterInfo.SpeedU IsNot Nothing Then
-                sw.WriteLine("Upload Speed" + RouterInfo.SpeedU(0).ToString)
+                sw.WriteLine("Upload Speed" + RouterInfo.SpeedU(0))
             End If
             If Not totaldisconnect = 0 Then
                 sw.WriteLine("Disconnects" + totaldisconnect.ToString)
@@ -271,20 +269,20 @@ Public Class UserControl1
             texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 106)
             RouterInfo.SnrDown = texttemp.Split("<")
             DSNR.Value = RouterInfo.SnrDown(0)
-            Dsnrlbl.Content = "SNR :" + RouterInfo.SnrDown(0).ToString
+            Dsnrlbl.Content = "SNR :" + RouterInfo.SnrDown(0)
 
             texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 107)
             RouterInfo.SnrUp = texttemp.Split("<")
             USNRgraph.Value = RouterInfo.SnrUp(0)
-            usnrlbl.Content = "SNR :" + RouterInfo.SnrUp(0).ToString
+            usnrlbl.Content = "SNR :" + RouterInfo.SnrUp(0)
 
             texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 110)
             RouterInfo.AtDown = texttemp.Split("<")
-            DAttenuation.Content = "Attenuation :" + RouterInfo.AtDown(0).ToString
+            DAttenuation.Content = "Attenuation :" + RouterInfo.AtDown(0)
 
             texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 111)
             RouterInfo.AtUp = texttemp.Split("<")
-            UAttenuation.Content = "Attenuation :" + RouterInfo.AtUp(0).ToString
+            UAttenuation.Content = "Attenuation :" + RouterInfo.AtUp(0)
 
             texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 114)
             RouterInfo.SpeedD = texttemp.Split("<")
@@ -360,7 +358,6 @@ Public Class UserControl1
             ' Closing the response releases the connection. .NET allows two concurrent connections
             ' per host by default, so unclosed responses would stall later checks.
             myResponse.Close()
-            myRequest = Nothing
             checkinternet = True
         Catch ex As System.Net.WebException
             checkinternet = False
@@ -444,12 +441,11 @@ Public Class UserControl1
                     texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 75)
                     Tempstring = texttemp.Substring(77)
                     RouterInfo.PowerDown = Tempstring.Split("<")
-                    Label10.Content = "Output Power(dB) :" + RouterInfo.PowerDown(0).ToString
+                    Label10.Content = "Output Power(dB) :" + RouterInfo.PowerDown(0)
 
-                    texttemp = ReadLineFormFile(InfoFolder + "RouterInfo.htm", 75)
                     Tempstring = texttemp.Substring(70)
                     RouterInfo.PowerUp = Tempstring.Split("/")
-                    Label11.Content = "Output Power(dB) :" + RouterInfo.PowerUp(0).ToString
+                    Label11.Content = "Output Power(dB) :" + RouterInfo.PowerUp(0)
 
                     weburi = New Uri("http://" + Uri.EscapeDataString(Userbox.Text) + ":" + Uri.EscapeDataString(Codebox.Password) + "@192.168.1.1/cgi/b/is/_pppoe_/dt/?be=0&l0=1&l1=2&name=Internet")
                     webbrowser2.Navigate(weburi)
@@ -797,13 +793,13 @@ Public Class UserControl1
             sw = New StreamWriter(DirectorySave + "/templog.txt ")
             sw.WriteLine("NetCheck Log File -----Time Started :" + StartTime.ToString)
             If RouterInfo.adsltype IsNot Nothing Then
-                sw.WriteLine("ADSL Type" + RouterInfo.adsltype(0).ToString)
+                sw.WriteLine("ADSL Type" + RouterInfo.adsltype(0))
             End If
             If RouterInfo.SpeedD IsNot Nothing Then
-                sw.WriteLine("Download Speed" + RouterInfo.SpeedD(0).ToString)
+                sw.WriteLine("Download Speed" + RouterInfo.SpeedD(0))
             End If
             If RouterInfo.SpeedU IsNot Nothing Then
-                sw.WriteLine("Upload Speed" + RouterInfo.SpeedU(0).ToString)
+                sw.WriteLine("Upload Speed" + RouterInfo.SpeedU(0))
             End If
             If Not totaldisconnect = 0 Then
                 sw.WriteLine("Disconnects" + totaldisconnect.ToString)
@@ -923,7 +919,7 @@ Public Class UserControl1
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Button16.Click
 
         currentip = TextBox2.Text
-        Pingresult.Content = ("Pinging the selected server.....")
+        Pingresult.Content = "Pinging the selected server....."
         If RadioButton1.IsChecked = True AndAlso ValidateIP.IsBusy = False Then
             ValidateIP.RunWorkerAsync()
         End If
@@ -947,8 +943,8 @@ Public Class UserControl1
             If getpings.IsBusy = False Then
                 getpings.RunWorkerAsync()
             End If
-        ElseIf Not isvalidated Then
-            Pingresult.Content = ("The IP address was invalid or could not reach server.")
+        Else
+            Pingresult.Content = "The IP address was invalid or could not reach server."
         End If
     End Sub
 
@@ -968,12 +964,12 @@ Public Class UserControl1
 
     Private Sub Resolvedns_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Resolvedns.RunWorkerCompleted
 
-        If isresolved = True Then
+        If isresolved Then
             If getpings.IsBusy = False Then
                 getpings.RunWorkerAsync()
             End If
-        ElseIf Not isresolved Then
-            Pingresult.Content = ("The IP address was invalid or could not reach server.")
+        Else
+            Pingresult.Content = "The IP address was invalid or could not reach server."
         End If
     End Sub
 
